@@ -3,6 +3,7 @@ Namespace Utils
 ''' Declares the Windows CE CreateProcess call from coredll.dll. Through pi, an instance of this
 ''' class receives the new process and thread handles and IDs.
 ''' </summary>
+<System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
 Public Class PocketChefHelp
 
     <System.Runtime.InteropServices.DllImport("coredll.dll", EntryPoint:="CreateProcess")> _
