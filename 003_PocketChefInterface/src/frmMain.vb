@@ -177,6 +177,12 @@ Partial Public Class frmMain
             Me.Text = ""
             If updCook.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Me.Text = "PocketChef"
+                ' Recipes already listed follow their cookbook's folder when it is renamed.
+                For Each rowRecipe As DataRow In mdtRecipe.Rows
+                    If rowRecipe("CookbookID").Equals(row("CookbookID")) Then
+                        rowRecipe("RecipeFilePath") = row("CookbookDirectory") & "\" & rowRecipe("RecipeID") & Recipe.RecipeFileExt
+                    End If
+                Next
                 cmbCookbooks.DataSource = Nothing
                 Call LoadCookbook()
             End If

@@ -130,7 +130,7 @@ Partial Class frmUpdateRecipe
         '
         Me.cmbLevel.Items.Add("Easy")
         Me.cmbLevel.Items.Add("Medium")
-        Me.cmbLevel.Items.Add("Hard")
+        Me.cmbLevel.Items.Add("Expert")
         Me.cmbLevel.Location = New System.Drawing.Point(8, 134)
         Me.cmbLevel.Size = New System.Drawing.Size(96, 22)
         '

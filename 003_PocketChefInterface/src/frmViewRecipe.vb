@@ -140,8 +140,9 @@ Public Class frmViewRecipe
             MsgBox(ex.Message & vbCrLf & "Application Terminated")
 
         Finally
-            ' The form closes whether the user answers Yes or No, and also when the delete throws.
-            Me.Close()
+            ' The form closes as Back does, whether the user answers Yes or No, and also when the
+            ' delete throws; after a delete it returns Yes, so the caller reloads its list.
+            mnuBack_Click(sender, e)
         End Try
 
     End Sub
@@ -173,7 +174,8 @@ Public Class frmViewRecipe
 
     Private Sub mnuBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBack.Click
         If mDirtyTable Then
-            ' Yes tells the caller that a recipe was added or changed, so it can reload its list.
+            ' Yes tells the caller that a recipe was added, changed or deleted, so it can reload
+            ' its list.
             ' OK means nothing changed.
             DialogResult = DialogResult.Yes
         Else : DialogResult = DialogResult.OK

@@ -338,7 +338,9 @@ Namespace DataHandlers
 			If Not InObj Is Nothing Then
 				If DataSourceType = "XML" Then
 					' Each recipe file becomes a new Recipe read from that path and appended to
-					' OutObj. File order is whatever GetFiles returns, and existing rows are kept.
+					' OutObj. File order is whatever GetFiles returns, and existing rows are kept. The
+					' recipe keeps the path it was read from, not the one stored in the file, which is
+					' stale once its cookbook has been renamed.
 					recFileList = GetRecipeFileList(InObj)
 					' A second indent level for the loop, undone by the decrement of 2 below.
 					Debug.IndentLevel += 1
@@ -346,6 +348,7 @@ Namespace DataHandlers
 						rec = New Recipe
 						rec.SetRecipeFilePath = rFile.FullName
 						xml.RecipeSelect(rec)
+						rec.SetRecipeFilePath = rFile.FullName
 						OutObj.Insert(rec)
 					Next
 				ElseIf DataSourceType = "SQL" Then

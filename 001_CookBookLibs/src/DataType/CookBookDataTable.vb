@@ -145,9 +145,10 @@ Namespace DataType
 		Public Function setRelationship(ByVal pdtRep As RecipeDataTable) As DataRelation
 
 			' The relation is returned but not added to any DataSet. Both CookbookID columns must
-			' share a data type.
+			' share a data type. It is made without constraints, so the cookbook rows can be cleared
+			' and reloaded while recipes are loaded.
 			Dim relCookbook As System.Data.DataRelation = New DataRelation("Cookbook relationship", _
-														Me.Columns("CookbookID"), pdtRep.Columns("CookbookID"))
+														Me.Columns("CookbookID"), pdtRep.Columns("CookbookID"), False)
 			Return relCookbook
 
 		End Function
