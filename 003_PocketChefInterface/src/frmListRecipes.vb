@@ -91,6 +91,10 @@ Public Class frmListRecipes
             lvRecipes.Items.Add(li)
         Next
         lvRecipes.Visible = True
+        ' Under Mono the column headers are lost when items are added while the list is hidden, and
+        ' the columns can't be clicked to sort; setting the header style again brings them back.
+        lvRecipes.HeaderStyle = ColumnHeaderStyle.None
+        lvRecipes.HeaderStyle = ColumnHeaderStyle.Clickable
     End Sub
 
     Private Sub frmListRecipes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
