@@ -18,4 +18,4 @@ until (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null; do kill -0 $site; sleep 0.
 
 export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port PATH="$root/stubs:$PATH"
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
-timeout 600 xvfb-run -a mono "$runner" Tests/bin/Debug/net48/Tests.dll -parallel none "$@"
+timeout 600 xvfb-run -a mono "$runner" Tests/bin/Debug/net48/Tests.dll -parallel none -noshadow "$@"

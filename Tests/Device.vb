@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Writes the program's config.xml at its device path, with the data folders in a new
 ''' temporary folder, and makes CookBookConfig read it again.

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Lets a test answer the windows that a handler opens with ShowDialog or MsgBox: the action runs
 ''' on the first matching form once it is shown, from inside its modal loop.

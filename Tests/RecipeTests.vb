@@ -1,6 +1,3 @@
-Imports System.Drawing
-Imports System.Reflection
-
 Public Class RecipeTests
 
     Private Shared Sub ClickColumn(ByVal list As frmListRecipes, ByVal column As Integer)

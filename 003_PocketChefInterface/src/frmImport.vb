@@ -74,8 +74,9 @@ Partial Public Class frmImport
         Try
 
             ' lblTotal.Text holds totalPages from the last search and is "0" before one; a
-            ' non-numeric value makes CInt throw, which lands in the catch below.
-            If Me.cmbPageNum.SelectedIndex < CInt(Me.lblTotal.Text) Then
+            ' non-numeric value makes CInt throw, which lands in the catch below. SelectedIndex
+            ' counts from 0, so the last page is at totalPages - 1.
+            If Me.cmbPageNum.SelectedIndex < CInt(Me.lblTotal.Text) - 1 Then
                 Me.cmbPageNum.SelectedIndex += 1
                 Dim dRow As DataRowView = CType(Me.cmbPageNum.SelectedItem, DataRowView)
                 Dim PageUrl As String = CStr(dRow("PageUrl"))
@@ -94,8 +95,8 @@ Partial Public Class frmImport
     Private Sub btnPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrev.Click
         Try
 
-            ' Going back stops once the index reaches 1, so this handler never selects index 0.
-            If Me.cmbPageNum.SelectedIndex > 1 Then
+            ' Going back stops at index 0, the first page.
+            If Me.cmbPageNum.SelectedIndex > 0 Then
                 Me.cmbPageNum.SelectedIndex -= 1
                 Dim dRow As DataRowView = CType(Me.cmbPageNum.SelectedItem, DataRowView)
                 Dim PageUrl As String = CStr(dRow("PageUrl"))
@@ -205,7 +206,7 @@ Partial Public Class frmImport
         Me.Close()
     End Sub
 
-    Private Sub btnRead_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRead.Click
+    Private Sub btnRead_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRead.Click, mnuRead.Click
         If Me.lvRecipes.SelectedIndices.Count > 0 Then
 
             Try
