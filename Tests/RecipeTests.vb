@@ -166,6 +166,23 @@ Public Class RecipeTests
         main.Close()
     End Sub
 
+    Private Shared Sub Rename(ByVal main As frmMain, ByVal name As String)
+        WhenShown(Of frmUpdateCookbook)(Sub(form)
+                                            form.txtName.Text = name
+                                            form.btnSave.PerformClick()
+                                        End Sub)
+        main.mnuModify.PerformClick()
+    End Sub
+
+    Private Shared Sub ModifyProcedures(ByVal list As frmListRecipes, ByVal recipeName As String, ByVal procedures As String)
+        SelectListed(list, recipeName)
+        WhenShown(Of frmUpdateRecipe)(Sub(form)
+                                          form.txtProcedures.Text = procedures
+                                          form.btnSave.PerformClick()
+                                      End Sub)
+        list.mnuModify_Click(list, EventArgs.Empty)
+    End Sub
+
     <Fact>
     Public Sub RecipesOfARenamedCookbookCanBeModifiedAndDeletedInTheSameSession()
         Dim root As String = UseNewDataFolder()
@@ -174,19 +191,10 @@ Public Class RecipeTests
         NewRecipe(list, "Bean Soup", "Cy", "Medium", "1 cup beans")
         NewRecipe(list, "Corn Soup", "Bo", "Easy", "2 cups corn")
         list.Close()
-        WhenShown(Of frmUpdateCookbook)(Sub(form)
-                                            form.txtName.Text = "Family Stews"
-                                            form.btnSave.PerformClick()
-                                        End Sub)
-        main.mnuModify.PerformClick()
+        Rename(main, "Family Stews")
 
         list = ShowRecipes(frmMain.Cookbooks.Item(frmMain.Cookbooks.Rows(0)), loaded:=True)
-        SelectListed(list, "Bean Soup")
-        WhenShown(Of frmUpdateRecipe)(Sub(form)
-                                          form.txtProcedures.Text = "Soak overnight."
-                                          form.btnSave.PerformClick()
-                                      End Sub)
-        list.mnuModify_Click(list, EventArgs.Empty)
+        ModifyProcedures(list, "Bean Soup", "Soak overnight.")
         SelectListed(list, "Corn Soup")
         Answer("Yes")
         list.mnuDelete_Click(list, EventArgs.Empty)
@@ -206,21 +214,12 @@ Public Class RecipeTests
         Dim list As frmListRecipes = ShowRecipes(NewCookbook(main, "Family Soups"))
         NewRecipe(list, "Bean Soup", "Cy", "Medium", "1 cup beans")
         list.Close()
-        WhenShown(Of frmUpdateCookbook)(Sub(form)
-                                            form.txtName.Text = "Family Stews"
-                                            form.btnSave.PerformClick()
-                                        End Sub)
-        main.mnuModify.PerformClick()
+        Rename(main, "Family Stews")
         main.Close()
 
         main = ShowMain()
         list = ShowRecipes(frmMain.Cookbooks.Item(frmMain.Cookbooks.Rows(0)))
-        SelectListed(list, "Bean Soup")
-        WhenShown(Of frmUpdateRecipe)(Sub(form)
-                                          form.txtProcedures.Text = "Soak overnight."
-                                          form.btnSave.PerformClick()
-                                      End Sub)
-        list.mnuModify_Click(list, EventArgs.Empty)
+        ModifyProcedures(list, "Bean Soup", "Soak overnight.")
         list.Close()
         Dim stored As String = File.ReadAllText(Directory.GetFiles(root & "/Recipes/Family_Stews").Single())
         Answer("Yes")
