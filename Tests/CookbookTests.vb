@@ -63,6 +63,9 @@ Public Class CookbookTests
         Dim list As frmListRecipes = ShowRecipes(cookbook)
         Dim recipeFile As String = NewRecipe(list, "Leek Soup", "Ann", "Easy", "2 leeks")
         list.Close()
+        NewCookbook(main, "Breads", "Loaves")
+        NewCookbook(main, "Cakes", "Sweet")
+        main.cmbCookbooks.SelectedIndex = 2
 
         Answer("Yes")
         main.mnuDelete.PerformClick()
@@ -70,7 +73,10 @@ Public Class CookbookTests
         Assert.False(File.Exists(recipeFile))
         Assert.False(Directory.Exists(root & "/Recipes/Family_Soups"))
         Assert.DoesNotContain("Family Soups", File.ReadAllText(root & "/Cookbooks/Cookbooks.xml"))
-        Assert.Equal(0, frmMain.Cookbooks.Rows.Count)
+        Assert.Equal(2, frmMain.Cookbooks.Rows.Count)
+        Dim shown As DataRowView = DirectCast(main.cmbCookbooks.SelectedItem, DataRowView)
+        Assert.Equal("Breads", shown("CookbookName"))
+        Assert.StartsWith("Loaves" & vbCrLf, main.txtDescription.Text)
         main.Close()
     End Sub
 

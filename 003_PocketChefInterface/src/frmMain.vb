@@ -221,6 +221,9 @@ Partial Public Class frmMain
                     End If
                 Next
                 Call CookBook.Delete(mCook, mdtCook)
+                ' Mono does not always move the binding off a removed row, so the list is reloaded.
+                cmbCookbooks.DataSource = Nothing
+                Call LoadCookbook()
             End If
 
         Catch ex As Exception
