@@ -65,17 +65,25 @@ Public Class RecipeTests
         Dim root As String = UseNewDataFolder()
         Dim main As frmMain = ShowMain()
         Dim list As frmListRecipes = ShowRecipes(NewCookbook(main, "Family Soups"))
-        Using picture As New Bitmap(8, 8)
-            picture.Save(root & "/leek.gif", Imaging.ImageFormat.Gif)
+        ' A JPG larger than the 80x80 box, which must be clipped to its centre.
+        Using picture As New Bitmap(100, 100), painter As Graphics = Graphics.FromImage(picture)
+            painter.Clear(Color.Navy)
+            picture.Save(root & "/leek.jpg", Imaging.ImageFormat.Jpeg)
         End Using
-        NewRecipe(list, "Leek Soup", "Ann Lee", "Medium", "2 leeks" & vbCrLf & "1 potato", root & "/leek.gif")
+        NewRecipe(list, "Leek Soup", "Ann Lee", "Medium", "2 leeks" & vbCrLf & "1 potato", root & "/leek.jpg")
         SelectListed(list, "Leek Soup")
 
         Dim text As String = Nothing
-        Dim imageShown As Boolean
+        Dim centre As Color
         WhenShown(Of frmViewRecipe)(Sub(view)
                                         text = view.txtContent.Text
-                                        imageShown = view.picRecipe.Image IsNot Nothing
+                                        view.TabControl1.SelectedTab = view.tbpImage
+                                        view.Refresh()
+                                        Application.DoEvents()
+                                        Using screen As New Bitmap(1, 1), painter As Graphics = Graphics.FromImage(screen)
+                                            painter.CopyFromScreen(view.picRecipe.PointToScreen(New Point(40, 40)), Point.Empty, New Size(1, 1))
+                                            centre = screen.GetPixel(0, 0)
+                                        End Using
                                         view.mnuBack.PerformClick()
                                     End Sub)
         list.btnView.PerformClick()
@@ -83,7 +91,7 @@ Public Class RecipeTests
         Assert.Contains("Leek Soup" & vbCrLf & "By Ann Lee" & vbCrLf & "Level: Medium", text)
         Assert.Contains("Ingredients:" & vbCrLf & "2 leeks" & vbCrLf & "1 potato", text)
         Assert.Contains("Cook Leek Soup.", text)
-        Assert.True(imageShown)
+        Assert.True(centre.B > 100 AndAlso centre.R < 40 AndAlso centre.G < 40, "The screen shows " & centre.ToString() & " at the picture's centre.")
         list.Close()
         main.Close()
     End Sub

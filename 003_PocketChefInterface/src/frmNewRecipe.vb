@@ -180,7 +180,8 @@ Public Class frmNewRecipe
             ' The picture box is hidden while its image and size change, then shown again at 80 by
             ' 80.
             imgRecipe.Visible = False
-            imgRecipe.Image = New System.Drawing.Bitmap(txtImage.Text)
+            ' Mono does not draw a clipped 24-bit bitmap (a JPG) on screen, so a 32-bit copy is shown.
+            imgRecipe.Image = New System.Drawing.Bitmap(New System.Drawing.Bitmap(txtImage.Text))
             imgRecipe.Text = "Recipe Image"
             imgRecipe.Width = 80
             imgRecipe.Height = 80

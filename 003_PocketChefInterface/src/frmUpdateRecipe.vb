@@ -106,7 +106,8 @@ Public Class frmUpdateRecipe
         ' the box empty and raises no error.
         If System.IO.File.Exists(Me.mRecipe.RecipeImageFilePath) Then
             Me.imgRecipe.Visible = False
-            Me.imgRecipe.Image = New System.Drawing.Bitmap(Me.mRecipe.RecipeImageFilePath)
+            ' Mono does not draw a clipped 24-bit bitmap (a JPG) on screen, so a 32-bit copy is shown.
+            Me.imgRecipe.Image = New System.Drawing.Bitmap(New System.Drawing.Bitmap(Me.mRecipe.RecipeImageFilePath))
             Me.imgRecipe.Text = "Recipe Image"
             Me.imgRecipe.Width = 80
             Me.imgRecipe.Height = 80
@@ -121,7 +122,8 @@ Public Class frmUpdateRecipe
             ' OK button was pressed.
             Me.txtImage.Text = ofdImageFile.FileName
             Me.imgRecipe.Visible = False
-            Me.imgRecipe.Image = New System.Drawing.Bitmap(Me.txtImage.Text)
+            ' Mono does not draw a clipped 24-bit bitmap (a JPG) on screen, so a 32-bit copy is shown.
+            Me.imgRecipe.Image = New System.Drawing.Bitmap(New System.Drawing.Bitmap(Me.txtImage.Text))
             Me.imgRecipe.Text = "Recipe Image"
             Me.imgRecipe.Width = 80
             Me.imgRecipe.Height = 80

@@ -80,7 +80,8 @@ Public Class frmViewRecipe
             ' The picture is hidden while the bitmap is loaded and resized, then shown once at the
             ' end.
             picRecipe.Visible = False
-            picRecipe.Image = New System.Drawing.Bitmap(mRecipe.RecipeImageFilePath)
+            ' Mono does not draw a clipped 24-bit bitmap (a JPG) on screen, so a 32-bit copy is shown.
+            picRecipe.Image = New System.Drawing.Bitmap(New System.Drawing.Bitmap(mRecipe.RecipeImageFilePath))
             picRecipe.Text = "Recipe Image"
             picRecipe.Width = 80
             picRecipe.Height = 80
