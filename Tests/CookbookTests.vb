@@ -59,6 +59,10 @@ Public Class CookbookTests
     Public Sub DeleteRemovesTheRecipesTheStoreEntryAndTheFolder()
         Dim root As String = UseNewDataFolder()
         Dim main As frmMain = ShowMain()
+        ' With no cookbook to delete, nothing happens.
+        Answer("Yes")
+        main.mnuDelete.PerformClick()
+        Assert.False(main.IsDisposed)
         Dim cookbook As CookBook = NewCookbook(main, "Family Soups")
         Dim list As frmListRecipes = ShowRecipes(cookbook)
         Dim recipeFile As String = NewRecipe(list, "Leek Soup", "Ann", "Easy", "2 leeks")

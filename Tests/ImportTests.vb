@@ -81,7 +81,7 @@ Public Class ImportTests
         Assert.Equal("Claire Dubois", fields(1))
         Assert.Equal("Expert", fields(2))
         Assert.Equal("6 onions, thinly sliced" & vbCrLf & "4 tablespoons butter" & vbCrLf & "8 cups beef stock" & vbCrLf &
-                     "6 slices bread, toasted" & vbCrLf & "2 cups grated cheese" & vbCrLf, fields(3))
+                     "6 slices bread, toasted" & vbCrLf & "2 cups grated Gruyère" & vbCrLf, fields(3))
         Assert.StartsWith("Cook the onions slowly in the butter", fields(4))
         Assert.EndsWith("grill until bubbling.", fields(4))
         import.Close()
@@ -89,16 +89,21 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub NameThatMatchesNothingAsksToTryAgain()
+    Public Sub NameOrUrlThatMatchesNothingAsksToTryAgain()
         Dim main As frmMain = Nothing
         Dim import As frmImport = ShowImport(main)
 
         Dim message As List(Of String) = Answer("OK")
         import.txtName.Text = "marzipan"
         import.btnSearchByName.PerformClick()
+        Dim urlMessage As List(Of String) = Answer("OK")
+        import.tbcImports.SelectedTab = import.ByUrl
+        import.txtUrl.Text = "http://www.foodnetwork.com/food/recipes/recipe/0,1,FOOD_999,00.html"
+        import.btnSearchByUrl.PerformClick()
 
         Assert.Equal("Search not found, please try again", message.Single())
         Assert.Equal(0, import.lvRecipes.Items.Count)
+        Assert.Equal("Recipe not found, please try again", urlMessage.Single())
         import.Close()
         main.Close()
     End Sub

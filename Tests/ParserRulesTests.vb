@@ -56,12 +56,13 @@ Public Class ParserRulesTests
     End Sub
 
     <Fact>
-    Public Sub RegUtilsThrowsWithoutAMatchAndGroupZeroIsTheWholeMatch()
+    Public Sub RegUtilsThrowsWithoutAMatchKeepsTheMatchesInOrderAndGroupZeroIsTheWholeMatch()
         Dim utils As New RegUtils()
 
         Assert.Equal("Cannot extract the value", Assert.Throws(Of Exception)(Sub() utils.ExtractSingleValue("soup", New String() {"\d+", "0"})).Message)
-        Assert.Equal("a1", utils.ExtractSingleValue("a1", New String() {"[a-z](?<digit>\d)", "0"}))
-        Assert.Equal("1", utils.ExtractSingleValue("a1", New String() {"[a-z](?<digit>\d)", "digit"}))
+        Assert.Equal(New Object() {"a1", "b2"}, utils.ExtractMultiValue("a1 b2", New String() {"[a-z](?<digit>\d)", "0"}).ToArray())
+        Assert.Equal("1", utils.ExtractSingleValue("a1 b2", New String() {"[a-z](?<digit>\d)", "digit"}))
+        Assert.Equal("Beat the eggs.", utils.ExtractSingleValue("<span class=""bodytext"">Beat the eggs.</span>", RegExpert.FoodTV.RegString.ProcedureRegex))
     End Sub
 
 End Class

@@ -102,13 +102,22 @@ Public Class RecipeTests
         Dim list As frmListRecipes = ShowCookbookWithRecipes(main)
         SelectListed(list, "Apple Pie")
 
+        Dim keptOpen As Boolean
+        Dim folder As String = list.SelectedCookbook.CookbookDirectory
         WhenShown(Of frmUpdateRecipe)(Sub(form)
                                           form.txtName.Text = "Apple Crumble"
                                           form.txtProcedures.Text = "Simmer for an hour."
+                                          ' A save that fails keeps the edits open, to be saved again.
+                                          Directory.Move(folder, folder & ".away")
+                                          Answer("OK")
+                                          form.btnSave.PerformClick()
+                                          keptOpen = form.Visible
+                                          Directory.Move(folder & ".away", folder)
                                           form.btnSave.PerformClick()
                                       End Sub)
         list.mnuModify_Click(list, EventArgs.Empty)
 
+        Assert.True(keptOpen)
         Assert.Equal(New String() {"Apple Crumble", "Bean Soup", "Corn Bread"}, ListedNames(list.lvRecipes))
         Dim row As DataRow = frmMain.Recipes.Rows.Cast(Of DataRow)().Single(Function(r) r("RecipeName").Equals("Apple Crumble"))
         Dim saved As String = File.ReadAllText(row("RecipeFilePath").ToString)
@@ -237,6 +246,28 @@ Public Class RecipeTests
         Assert.False(Directory.Exists(root & "/Recipes/Family_Soups"))
         Assert.False(Directory.Exists(root & "/Recipes/Family_Stews"))
         Assert.Equal(0, frmMain.Cookbooks.Rows.Count)
+        Assert.Equal("", main.cmbCookbooks.Text & main.txtDescription.Text)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ListClosedWithoutBackOpensAgainFromTheMainWindow()
+        Dim main As frmMain = Nothing
+        ShowCookbookWithRecipes(main).Close()
+        main.Close()
+        main = ShowMain()
+
+        WhenShown(Of frmListRecipes)(Sub(form) form.Close())
+        main.btnView.PerformClick()
+        Dim listed() As String = Nothing
+        WhenShown(Of frmListRecipes)(Sub(form)
+                                         listed = ListedNames(form.lvRecipes)
+                                         form.btnBack.PerformClick()
+                                     End Sub)
+        main.btnView.PerformClick()
+
+        Assert.False(main.IsDisposed)
+        Assert.Equal(New String() {"Apple Pie", "Bean Soup", "Corn Bread"}, listed)
         main.Close()
     End Sub
 
@@ -246,12 +277,17 @@ Public Class RecipeTests
         Dim list As frmListRecipes = ShowCookbookWithRecipes(main)
         SelectListed(list, "Bean Soup")
 
+        Dim keptOpen As Boolean
         WhenShown(Of frmViewRecipe)(Sub(view)
+                                        Answer("No")
+                                        view.mnuDelete.PerformClick()
+                                        keptOpen = view.Visible
                                         Answer("Yes")
                                         view.mnuDelete.PerformClick()
                                     End Sub)
         list.btnView.PerformClick()
 
+        Assert.True(keptOpen)
         Assert.Equal(New String() {"Apple Pie", "Corn Bread"}, ListedNames(list.lvRecipes))
         list.Close()
         main.Close()

@@ -35,6 +35,49 @@ Public Class StorageRulesTests
     End Sub
 
     <Fact>
+    Public Sub RecipeFileWithNoIngredientsReadsBackWhatItWrote()
+        UseNewDataFolder()
+        ShowMain().Close()
+        Dim soups As New CookBook("Soups")
+        CookBook.Create(soups, New CookBookDataTable("Cookbooks"))
+        Dim toast As New Recipe()
+        toast.RecipeName = "Toast"
+        toast.RecipeProcedures = "Toast the bread."
+        toast.RecipeImageFilePath = "/tmp/toast.gif"
+        toast.CookbookID = soups.CookbookID
+        toast.CookbookDirectory = soups.CookbookDirectory
+        toast.InitRecipeFilePath()
+        Recipe.Create(toast, New RecipeDataTable("Saved"))
+
+        Dim loaded As New RecipeDataTable("Loaded")
+        Recipe.Select(soups, loaded)
+
+        Dim row As DataRow = loaded.Rows.Find(toast.RecipeID)
+        Assert.Equal("", row("RecipeIngredients"))
+        Assert.Equal("Toast the bread.", row("RecipeProcedures"))
+        Assert.Equal("/tmp/toast.gif", row("RecipeImageFilePath"))
+        Assert.InRange(toast.RecipeLastModified - CDate(row("RecipeLastModified")), TimeSpan.Zero, TimeSpan.FromSeconds(1))
+    End Sub
+
+    <Fact>
+    Public Sub RecipeViewsSelectACookbooksRecipesByNameOrOneRecipeByID()
+        Dim recipes As New RecipeDataTable("Recipes")
+        For Each entry As String() In {New String() {"1", "Pea Soup", "071220261200001111"}, New String() {"2", "Bean Soup", "071220261200001111"},
+                                       New String() {"3", "Apple Pie", "071220261200002222"}}
+            Dim recipe As New CookBookLibs.CBML.RecipeML()
+            recipe.ID = entry(0)
+            recipe.Name = entry(1)
+            recipe.CID = entry(2)
+            recipes.Insert(recipe)
+        Next
+
+        Dim overview As DataView = recipes.RecipeOverView("071220261200001111")
+
+        Assert.Equal(New Object() {"Bean Soup", "Pea Soup"}, overview.Cast(Of DataRowView)().Select(Function(row) row("RecipeName")).ToArray())
+        Assert.Equal("Apple Pie", recipes.RecipeSingleView("3").RecipeName)
+    End Sub
+
+    <Fact>
     Public Sub SettingsAreReadByNameOrKeyAndAnAbsentOneIsEmpty()
         WriteConfig("<add name=""DataSourceType"" value=""XML"" />" & vbLf & _
                     "<add key=""RecipeDirPath"" value=""/recipes"" />" & vbLf & _
@@ -45,6 +88,10 @@ Public Class StorageRulesTests
         Assert.Equal("Books", CookBookConfig.CookbookFilename)
         Assert.Equal("", CookBookConfig.CookbookDirPath)
         Assert.Equal(-1, CookBookConfig.CookTrace)
+
+        WriteConfig("<add key=""CookBookTrace"" value=""2"" />")
+        Assert.False(CookBookTrace.TraceOff)
+        Assert.True(CookBookTrace.TraceInfo)
 
         WriteConfig("")
         File.Delete(ConfigFile)

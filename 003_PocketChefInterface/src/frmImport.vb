@@ -124,6 +124,7 @@ Partial Public Class frmImport
                 Dim open As Integer = newRecipe.ShowDialog
                 If open = Windows.Forms.DialogResult.OK Then
                 End If
+                newRecipe.Dispose()
 
             Else
                 MsgBox("Recipe not found, please try again", Nothing, Nothing)

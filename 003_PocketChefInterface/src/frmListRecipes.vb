@@ -137,14 +137,15 @@ Public Class frmListRecipes
         Try
             Me.Text = ""
             If mfrmNewRecipe.ShowDialog = DialogResult.OK Then
-                Me.Text = "PocketChef"
                 LoadRecipes("RecipeName, RecipeAuthor, RecipeLevel", "ASC")
             End If
+            Me.Text = "PocketChef"
         Catch ex As Exception
             ' Any failure while the dialog runs closes this list form after the message.
             MsgBox(ex.Message & vbCr & vbLf & "Application Terminated")
             Me.Close()
         End Try
+        mfrmNewRecipe.Dispose()
 
     End Sub
 
@@ -156,9 +157,9 @@ Public Class frmListRecipes
             Try
                 Me.Text = ""
                 If mfrmUpdateRecipe.ShowDialog = DialogResult.OK Then
-                    Me.Text = "PocketChef"
                     LoadRecipes("RecipeName, RecipeAuthor, RecipeLevel", "ASC")
                 End If
+                Me.Text = "PocketChef"
             Catch ex As Exception
                 MsgBox(ex.Message & vbCr & vbLf & "Application Terminated")
                 Me.Close()
@@ -166,6 +167,7 @@ Public Class frmListRecipes
         Else
             MsgBox("Please select a recipe")
         End If
+        mfrmUpdateRecipe.Dispose()
     End Sub
 
     Friend Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
@@ -200,6 +202,7 @@ Public Class frmListRecipes
         Else
             MsgBox("Please select a recipe")
         End If
+        mfrmShoppingList.Dispose()
     End Sub
 
     Private Sub mnuCredits_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCredit.Click
@@ -214,12 +217,10 @@ Public Class frmListRecipes
             mfrmViewRecipe.SelectedID = Me.lvRecipes.Items(Me.lvRecipes.SelectedIndices.Item(0)).SubItems(3).Text
             Try
                 Me.Text = ""
-                If mfrmViewRecipe.ShowDialog = DialogResult.OK Then
-                    Me.Text = "PocketChef"
-                ElseIf mfrmViewRecipe.DialogResult = DialogResult.Yes Then
-                    Me.Text = "PocketChef"
+                If mfrmViewRecipe.ShowDialog = DialogResult.Yes Then
                     LoadRecipes("RecipeName", "ASC")
                 End If
+                Me.Text = "PocketChef"
             Catch ex As Exception
                 MsgBox(ex.Message & vbCr & vbLf & "Application Terminated")
                 Me.Close()
@@ -227,6 +228,7 @@ Public Class frmListRecipes
         Else
             MsgBox("Please select a recipe")
         End If
+        mfrmViewRecipe.Dispose()
 
     End Sub
 
@@ -248,13 +250,14 @@ Public Class frmListRecipes
         Try
             Me.Text = ""
             If mfrmImport.ShowDialog = DialogResult.OK Then
-                Me.Text = "PocketChef"
                 LoadRecipes("RecipeName, RecipeAuthor, RecipeLevel", "ASC")
             End If
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & vbLf & "Application Terminated")
             Me.Close()
         End Try
+        mfrmImport.Dispose()
 
     End Sub
 End Class

@@ -90,6 +90,8 @@ Partial Public Class frmMain
             cmbCookbooks.DisplayMember = "CookbookName"
             cmbCookbooks.ValueMember = "CookbookID"
             cmbCookbooks.Visible = True
+            ' An empty list shows no cookbook: Mono keeps the last name, and nothing clears its description.
+            If dvCook.Count = 0 Then cmbCookbooks.Text = "" : txtDescription.Text = ""
             txtDescription.Refresh()
 
         Catch errIO As IOException
@@ -134,15 +136,16 @@ Partial Public Class frmMain
         Try
 
             Me.Text = ""
-            If fListRecipe.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me.Text = "PocketChef"
-                ' The flag is written back only when the dialog returns OK.
-                mhtLoadFlag.Item(tmp.CookbookID) = frmListRecipes.LoadFlag
-            End If
+            fListRecipe.ShowDialog()
+            Me.Text = "PocketChef"
+            ' The flag is written back however the list was closed, since its recipes are loaded by
+            ' then; loading them again would add each row twice.
+            mhtLoadFlag.Item(tmp.CookbookID) = frmListRecipes.LoadFlag
         Catch ex As Exception
             MsgBox(ex.Message & ControlChars.CrLf & "Application Terminated")
             Me.Close()
         End Try
+        fListRecipe.Dispose()
 
     End Sub
 
@@ -152,16 +155,17 @@ Partial Public Class frmMain
         Try
             Me.Text = ""
             If newCook.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me.Text = "PocketChef"
                 ' The combo is unbound before LoadCookbook, which clears its Items and a bound
                 ' combo does not allow that.
                 cmbCookbooks.DataSource = Nothing
                 Call LoadCookbook()
             End If
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & ControlChars.CrLf & "Application Terminated")
             Me.Close()
         End Try
+        newCook.Dispose()
     End Sub
 
     Private Sub mnuModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuModify.Click
@@ -176,7 +180,6 @@ Partial Public Class frmMain
 
             Me.Text = ""
             If updCook.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me.Text = "PocketChef"
                 ' Recipes already listed follow their cookbook's folder when it is renamed.
                 For Each rowRecipe As DataRow In mdtRecipe.Rows
                     If rowRecipe("CookbookID").Equals(row("CookbookID")) Then
@@ -186,10 +189,12 @@ Partial Public Class frmMain
                 cmbCookbooks.DataSource = Nothing
                 Call LoadCookbook()
             End If
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & ControlChars.CrLf & "Application Terminated")
             Me.Close()
         End Try
+        updCook.Dispose()
 
     End Sub
 
@@ -203,6 +208,7 @@ Partial Public Class frmMain
             If MsgBox("Are you sure ?", MsgBoxStyle.YesNo, "Delete Cookbook") = MsgBoxResult.Yes Then
 
                 row2Del = DirectCast(cmbCookbooks.SelectedItem, DataRowView)
+                If row2Del Is Nothing Then Exit Sub
                 dtRecipe = New RecipeDataTable("DelRecipes")
 
                 mCook = mdtCook.Item(row2Del.Row)

@@ -115,9 +115,8 @@ Public Class frmNewRecipe
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            MsgBox(ex.Message & Chr(13) & Chr(10) & "Application Terminated")
-            ' On failure the form closes without setting DialogResult to OK.
-            Me.Close()
+            ' On failure the form stays open, with what was typed, so it can be mended and saved.
+            MsgBox(ex.Message)
         End Try
 
 
@@ -131,8 +130,8 @@ Public Class frmNewRecipe
 
             ' Save & Add replaces mRecipe with a new object, so the bindings made at load no
             ' longer point to it, and the field values have to be copied by hand. If no level is
-            ' selected, SelectedItem is Nothing, the copy throws, and the Catch below closes the
-            ' form.
+            ' selected, SelectedItem is Nothing, the copy throws, and the Catch below keeps the
+            ' form open.
             ManualBinding()
             mRecipe.CookbookDirectory = Me.mCook.CookbookDirectory ' path to the books
             mRecipe.InitRecipeFilePath()
@@ -142,8 +141,7 @@ Public Class frmNewRecipe
             ' save has a selected level.
             RecycleRecipeObj()
         Catch ex As Exception
-            MsgBox(ex.Message & Chr(13) & Chr(10) & "Application Terminated")
-            Me.Close()
+            MsgBox(ex.Message)
         End Try
     End Sub
 

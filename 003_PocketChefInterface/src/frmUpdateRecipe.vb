@@ -37,8 +37,8 @@ Public Class frmUpdateRecipe
         ' normally writes back only on validation, so this keeps the last edit from being lost.
         Me.mRecipe.RecipeName = Me.txtName.Text
         Me.mRecipe.RecipeAuthor = Me.txtAuthor.Text
-        ' Throws if no level is chosen. btnSave_Click then shows the message and closes without
-        ' returning OK.
+        ' Throws if no level is chosen. btnSave_Click then shows the message and keeps the form
+        ' open, so the level can be chosen and the recipe saved again.
         Me.mRecipe.RecipeLevel = Me.cmbLevel.SelectedItem.ToString
         Me.mRecipe.RecipeIngredients = Me.txtIngredients.Text
         Me.mRecipe.RecipeProcedures = Me.txtProcedures.Text
@@ -77,8 +77,7 @@ Public Class frmUpdateRecipe
             Me.DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            MsgBox(ex.Message + Chr(13) + Chr(10) + "Application Terminated")
-            Me.Close()
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -106,11 +106,7 @@ Public Class frmViewRecipe
 
             Me.Text = ""
 
-            ' The title is restored only when the dialog returns OK.
             If (frmUpdRecipe.ShowDialog() = DialogResult.OK) Then
-                'Restore title
-                Me.Text = "PocketChef"
-
                 'Get updated recipe
                 mRecipe = frmUpdRecipe.GetRecipe
 
@@ -120,10 +116,13 @@ Public Class frmViewRecipe
                 mDirtyTable = True
 
             End If
+            'Restore title
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & "Application Terminated")
             Me.Close()
         End Try
+        frmUpdRecipe.Dispose()
 
     End Sub
 
@@ -135,14 +134,13 @@ Public Class frmViewRecipe
                 Recipe.Delete(mRecipe, frmMain.Recipes)
                 'Dirty table
                 mDirtyTable = True
+                ' The form closes as Back does, and returns Yes, so the caller reloads its list.
+                mnuBack_Click(sender, e)
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & "Application Terminated")
-
-        Finally
-            ' The form closes as Back does, whether the user answers Yes or No, and also when the
-            ' delete throws; after a delete it returns Yes, so the caller reloads its list.
+            ' The form also closes when the delete throws. After No it stays open.
             mnuBack_Click(sender, e)
         End Try
 
@@ -155,15 +153,14 @@ Public Class frmViewRecipe
         Try
             Me.Text = ""
 
-            If (frmShopping.ShowDialog() = DialogResult.OK) Then
-                'Restore title
-                Me.Text = "PocketChef"
-
-            End If
+            frmShopping.ShowDialog()
+            'Restore title
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & "Application Terminated")
             Me.Close()
         End Try
+        frmShopping.Dispose()
 
     End Sub
 
@@ -194,8 +191,6 @@ Public Class frmViewRecipe
             Me.Text = ""
 
             If (frmNew.ShowDialog() = DialogResult.OK) Then
-                'Restore title
-                Me.Text = "PocketChef"
                 'Get new recipe
                 mRecipe = frmNew.NewRecipe
 
@@ -205,10 +200,13 @@ Public Class frmViewRecipe
                 mDirtyTable = True
 
             End If
+            'Restore title
+            Me.Text = "PocketChef"
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & "Application Terminated")
             Me.Close()
         End Try
+        frmNew.Dispose()
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click

@@ -2,8 +2,8 @@
 ''' Stand-in for the FoodTV web site (web.foodnetwork.com and www.foodnetwork.com), which can't be
 ''' reached from here. It listens on 127.0.0.1, at the port given as its first argument, and
 ''' answers the proxy-style requests that the program sends through http_proxy: the recipe
-''' search, its further pages and each recipe's page, all made from the recipes in recipes.xml.
-''' Anything else gets 404.
+''' search, its further pages and each recipe's page, all made from the recipes in recipes.xml,
+''' sent in windows-1252, which the Content-Type names. Anything else gets 404.
 ''' </summary>
 Public Class FoodSite
 
@@ -48,10 +48,10 @@ Public Class FoodSite
                 If Uri.TryCreate(target, UriKind.Absolute, url) Then page = MakePage(url)
             End If
 
-            Dim body() As Byte = Encoding.UTF8.GetBytes(If(page, "<html><body>Not Found</body></html>"))
+            Dim body() As Byte = Encoding.GetEncoding("windows-1252").GetBytes(If(page, "<html><body>Not Found</body></html>"))
             Dim head() As Byte = Encoding.ASCII.GetBytes( _
                 If(page Is Nothing, "HTTP/1.1 404 Not Found", "HTTP/1.1 200 OK") & vbCrLf & _
-                "Content-Type: text/html; charset=utf-8" & vbCrLf & _
+                "Content-Type: text/html; charset=windows-1252" & vbCrLf & _
                 "Content-Length: " & body.Length & vbCrLf & _
                 "Connection: close" & vbCrLf & vbCrLf)
             stream.Write(head, 0, head.Length)

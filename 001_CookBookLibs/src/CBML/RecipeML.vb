@@ -208,6 +208,9 @@ Namespace CBML
                         Author = reader.ReadString()
                     ElseIf (nodeName = "TotalOfIngredients") Then
                         Total = reader.ReadString()
+                    ElseIf (nodeName = "Ingredients" And reader.IsEmptyElement) Then
+                        ' An empty array is written as <Ingredients />, which has no end element.
+                        IngredientStr = ""
                     ElseIf (nodeName = "Ingredients") Then
                         Dim tmpStr As String = ""
                         Do While reader.Read()

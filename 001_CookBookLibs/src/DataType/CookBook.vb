@@ -134,7 +134,8 @@ Namespace DataType
         REM Check to see if the object is valid in its current state
         Public Function CheckObject() As Boolean
             Debug.IndentLevel += 1
-            If mCookbookID.Equals(Guid.Empty) Then 'Exception: Invalid ID
+            If mCookbookID = "" Then 'Exception: Invalid ID
+                Debug.IndentLevel -= 1
                 Return False
             End If
             Debug.IndentLevel -= 1

@@ -201,14 +201,13 @@ Public Class Recipe
         Me.RecipeIngredients = pRecipeIngredients
         Me.RecipeProcedures = pRecipeProcedures
         Me.CookbookID = pCookbookID
-        ' The ID must be set before AssembleRecipeFilePath runs, because the file name is built
-        ' from it.
         Me.SetRecipeID() = CookBookMisc.IDByDate()
 
         ' DataSourceType must be "XML" or "SQL". Any other value throws before the image path and
-        ' time are set.
+        ' time are set. The cookbook's folder is not given here, so in XML mode the file path is
+        ' left empty until CookbookDirectory is set and InitRecipeFilePath builds it.
         If CookBookConfig.DataSourceType() = "XML" Then
-            Me.SetRecipeFilePath() = AssembleRecipeFilePath()
+            Me.SetRecipeFilePath() = ""
         ElseIf CookBookConfig.DataSourceType() = "SQL" Then
             Me.SetRecipeFilePath() = ""
         Else
@@ -218,7 +217,6 @@ Public Class Recipe
         Me.RecipeImageFilePath = pRecipeImageFilePath
 
         Me.RecipeLastModified() = Now
-        Me.SetRecipeFilePath() = AssembleRecipeFilePath()
         Debug.IndentLevel -= 1
     End Sub
 
@@ -284,14 +282,15 @@ Public Class Recipe
     Private Function AssembleRecipeFilePath() As String
         Debug.IndentLevel += 1
 
-        ' Throws only when all three checks fail.
-        If CookBookConfig.CookbookDirPath() <> "" Or mRecipeID IsNot Nothing Or mRecipeID <> "0" Then
+        ' Throws when any of the three checks fails.
+        If CookBookConfig.CookbookDirPath() <> "" And mRecipeID IsNot Nothing And mRecipeID <> "0" Then
             ' For example, CookbookDirectory "D:\Recipes\My_Book" and RecipeID "123" give
             ' "D:\Recipes\My_Book\123.xml".
             AssembleRecipeFilePath = CookbookDirectory + "\" + Me.RecipeID + mFileExt
         Else
             Throw New Exception("Application Configuration File Error, Please check App.config settings.")
         End If
+        Debug.IndentLevel -= 1
 
     End Function
 
@@ -368,6 +367,8 @@ Public Class Recipe
             JoinIngredientsToStr = RecipeIngredientsAry
         Catch ex As Exception
             Throw ex
+        Finally
+            Debug.IndentLevel -= 1
         End Try
     End Function
 

@@ -216,6 +216,7 @@ Public Class RecipeDataTable
         Debug.IndentLevel += 1
         Dim wRow As DataRow = NewRow()
         wRow = MyBase.Rows.Find(repID)
+        Debug.IndentLevel -= 1
         Return wRow
     End Function
 
@@ -235,7 +236,7 @@ Public Class RecipeDataTable
         Debug.IndentLevel -= 1
     End Sub
 
-    Public Function RecipeOverView(ByVal pCookbookID As Integer) As DataView
+    Public Function RecipeOverView(ByVal pCookbookID As String) As DataView
         Debug.IndentLevel += 1
         Dim wColumn As New DataColumn
         Dim wTable As New DataTable("Recipe")
@@ -245,15 +246,19 @@ Public Class RecipeDataTable
 
         For Each wColumn In MyBase.Columns
             If dccOverview.Contains(wColumn.ColumnName) Then
-                wTable.Columns.Add(wColumn)
+                ' A column can belong to one table only, so the view gets its own of that name.
+                wTable.Columns.Add(wColumn.ColumnName, wColumn.DataType)
             End If
         Next
 
-        ' Integer.ToString gives only digits and a sign, so the filter cannot pick up quotes from
-        ' the argument.
-        strFilter = "CookbookID = '" + pCookbookID.ToString + "'"
-        wTemp = New DataTable("Temp2")
-        wTemp.Rows.Add(wTable.Select(strFilter))
+        ' IDs are strings of 18 digits, which may start with 0. Quotes in the argument are doubled,
+        ' so the filter cannot pick them up.
+        strFilter = "CookbookID = '" + Replace(pCookbookID, "'", "''") + "'"
+        ' The rows are selected from this table and copied into the view's own.
+        wTemp = wTable.Clone()
+        For Each wRow As DataRow In MyBase.Select(strFilter)
+            wTemp.ImportRow(wRow)
+        Next
 
         wDataView = New DataView(wTemp)
         wDataView.Sort = "RecipeName"
@@ -263,7 +268,7 @@ Public Class RecipeDataTable
 
     End Function
 
-    Public Function RecipeSingleView(ByVal pRecipeID As Integer) As Recipe
+    Public Function RecipeSingleView(ByVal pRecipeID As String) As Recipe
         Debug.IndentLevel += 1
         Dim wColumn As New DataColumn
         Dim wTable As New DataTable("Recipe")
@@ -271,15 +276,15 @@ Public Class RecipeDataTable
 
         For Each wColumn In MyBase.Columns
             If dccSingleView.Contains(wColumn.ColumnName) Then
-                wTable.Columns.Add(wColumn)
+                wTable.Columns.Add(wColumn.ColumnName, wColumn.DataType)
             End If
         Next
 
-        strFilter = "RecipeID = '" + pRecipeID.ToString + "'"
+        strFilter = "RecipeID = '" + Replace(pRecipeID, "'", "''") + "'"
 
         Debug.IndentLevel -= 1
         ' Indexing the result with (0) throws IndexOutOfRangeException when no row matches the ID.
-        Return New Recipe(wTable.Select(strFilter)(0))
+        Return New Recipe(MyBase.Select(strFilter)(0))
     End Function
 End Class
 End Namespace

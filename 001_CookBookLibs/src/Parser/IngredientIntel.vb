@@ -52,9 +52,9 @@ Namespace Parser
             If Not _Result Then
                 For i As Integer = 0 To _Data.Length - 1
                     If ValidateByRegex(_Data(i).Trim, _IsBeganWithBRRegex) Then
-                        ' Removes the first four characters of the stored line, the length of
-                        ' <BR>, so later checks see the shortened line.
-                        _Data(i) = _Data(i).Remove(0, 4)
+                        ' Removes the leading spaces and the <BR> after them from the stored line,
+                        ' so later checks see the shortened line.
+                        _Data(i) = _Data(i).TrimStart.Remove(0, 4)
                     End If
                     ' Tested untrimmed, so a line starting with a space earns no point here.
                     If ValidateByRegex(_Data(i), _IsBeganWithNumberRegex) = True Then
@@ -116,6 +116,7 @@ Namespace Parser
             Call IsEndWithTitleColon()
         End Sub
         Public Function RunIntel() As Boolean
+            _TotalPoint = 0
             Call Processing()
             Return IsPass()
         End Function

@@ -108,6 +108,7 @@ Namespace Parser
             Dim wRes As WebResponse
             Dim sReader As StreamReader
             Try
+                _IsRequest = False
                 'Create a webrequest
                 wReq = WebRequest.Create(url)
 
@@ -117,18 +118,20 @@ Namespace Parser
 
                 'Get the StreamReader
                 wRes = wReq.GetResponse
-                ' StreamReader decodes as UTF-8 unless a byte order mark says otherwise. The
-                ' charset declared by the response is not used.
-                sReader = New StreamReader(wRes.GetResponseStream)
+                ' StreamReader decodes with the charset that the response declares, and as UTF-8
+                ' when it declares none, unless a byte order mark says otherwise.
+                Dim wEncoding As System.Text.Encoding = System.Text.Encoding.UTF8
+                If wRes.ContentType.ToLower.Contains("charset=") Then wEncoding = System.Text.Encoding.GetEncoding(CType(wRes, HttpWebResponse).CharacterSet)
+                sReader = New StreamReader(wRes.GetResponseStream, wEncoding)
 
                 'Assign the content to the class variable
                 _PageContent = sReader.ReadToEnd
-                ' Only set on success and never reset here, so after one good request it stays
-                ' True.
+                ' Set back to False when each request starts, so it tells of the last one.
                 _IsRequest = True
             Catch ex As WebException
-                ' Callers see a plain Exception, with the WebException as its InnerException.
-                Throw New Exception("Page not found", ex)
+                ' Passed on as it is, so the callers' WebException handlers report the page as not
+                ' found.
+                Throw ex
             Catch ex As Exception
                 Throw ex
             Finally
@@ -219,8 +222,6 @@ Namespace Parser
 
                     'Combine all the string data into one string
                     tmpStr = ""
-                    ' Reversed before joining, so matches A, B, C combine as "CBA".
-                    tmpRecipeUrls.Reverse()
                     For i As Integer = 0 To tmpRecipeUrls.Count - 1
                         tmpStr = tmpStr & tmpRecipeUrls.Item(i)
                     Next
@@ -241,7 +242,7 @@ Namespace Parser
         Public Function SearchByName(ByVal name As String, ByRef pager As DataTable, ByRef total As Integer) As RecipeDataTable
             Try
                 'Replace the empty space by a plus 
-                name = Replace(name, " ", "+")
+                name = Replace(Uri.EscapeDataString(name), "%20", "+")
 
                 'Make a url and perform a web request
                 Dim tmpUrl As String = Replace(_SearchRecipeUrl, "<SearchString>", name)

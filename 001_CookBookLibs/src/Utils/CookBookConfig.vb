@@ -13,8 +13,8 @@ Namespace Utils
         Const ConfigFile As String = "/Program Files/PocketChef/config.xml"
 
         ''' <summary>
-        ''' mHash is assigned before the file is read, so after a failed load later calls see an
-        ''' empty or partial table and do not load again.
+        ''' mHash is assigned before the file is read, and set back to Nothing when the load fails,
+        ''' so the next call loads the file again.
         ''' </summary>
         Private Shared Sub LoadConfigInfo()
             mHash = New Hashtable
@@ -29,8 +29,8 @@ Namespace Utils
                 Else
                     Throw (New Exception("Cannot find config.xml"))
                 End If
-            Catch ex As XmlException : Throw ex
-            Catch ex As Exception : Throw ex
+            Catch ex As XmlException : mHash = Nothing : Throw ex
+            Catch ex As Exception : mHash = Nothing : Throw ex
             Finally
                 ' The reader is closed before the stream it wraps.
                 If Not myFS Is Nothing Then myFS.Flush()

@@ -6,6 +6,12 @@ Imports System.IO
 Namespace Utils
 	Public Class CookBookMisc
 
+		''' <summary>
+		''' One generator for all IDs: a new Random seeded from the clock gives the same suffix to
+		''' IDs made within one clock tick.
+		''' </summary>
+		Private Shared mRandom As New Random()
+
 #Region "Shared Methods"
 
 		''' <summary>
@@ -29,10 +35,9 @@ Namespace Utils
 				CookBookMisc.StickyZero(yr, True) & CookBookMisc.StickyZero(hr, True) & _
 				   CookBookMisc.StickyZero(min, True) & CookBookMisc.StickyZero(sec, True)
 
-			Dim rnd As New Random()
 			' Next excludes the upper bound, so the suffix runs from 1000 to 9998. IDs made in the
 			' same second differ only by this suffix.
-			r = rnd.Next(1000, 9999)
+			r = mRandom.Next(1000, 9999)
 			IDByDate = dent & r.ToString()
 
 		End Function

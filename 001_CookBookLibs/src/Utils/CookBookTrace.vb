@@ -12,8 +12,8 @@ Namespace Utils
 		Private Shared mConfig As CookBookConfig
 
 		''' <summary>
-		''' Levels are cumulative: each property below is true for its own value and for every
-		''' higher one. Info (2) ranks below Warning (3).
+		''' Levels are cumulative: each property below but TraceOff is true for its own value and for
+		''' every higher one. Info (2) ranks below Warning (3). TraceOff is true for Off (0) alone.
 		''' </summary>
 		Public Enum TraceLevel As Integer
 			Off = 0
@@ -100,7 +100,7 @@ Namespace Utils
 
 		Public Shared ReadOnly Property TraceOff() As Boolean
 			Get
-				If CookBookConfig.CookTrace >= 0 Then
+				If CookBookConfig.CookTrace = 0 Then
 					Return True
 				Else
 					Return False

@@ -47,7 +47,7 @@ Namespace Core
 
                     If targetgroups = "0" Then
 
-                        valuearray.Insert(i, m.Groups(i).Value)
+                        valuearray.Insert(i, m.Groups(0).Value)
 
                     Else
 
@@ -56,6 +56,8 @@ Namespace Core
                         valuearray.Insert(i, m.Groups(targetgroups).Value)
 
                     End If
+                    ' Each match goes after the one before it, so the list keeps the input's order.
+                    i += 1
 
                 Next m
 

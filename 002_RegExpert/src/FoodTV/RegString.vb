@@ -52,7 +52,8 @@ Namespace FoodTV
 
         Public Shared ReadOnly Property ProcedureRegex() As String()
             Get
-                Dim reg As String = IngredientRegex(0)
+                ' The same pattern, with its group named for the procedure text.
+                Dim reg As String = IngredientRegex(0).Replace("IngredientValue", "ProcedureValue")
                 Dim targetGroups() As String = New String(1) {reg, "ProcedureValue"}
 
                 Return targetGroups
