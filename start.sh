@@ -5,7 +5,7 @@
 set -e
 cd "$(dirname "$0")"
 root=$PWD
-bin=003_PocketChefInterface/src/bin/Debug/net48
+bin=PocketChefInterface/src/bin/Debug/net48
 if [ ! -f $bin/PocketChefInterface.exe ] || [ ! -f $bin/libcoredll.so ]; then
     echo "PocketChef is not built yet: run ./test.sh first." >&2
     exit 1
@@ -13,8 +13,8 @@ fi
 
 device="/Program Files/PocketChef"
 mkdir -p "$device/Help"
-cp 003_PocketChefInterface/src/config.xml "$device/"
-cp 003_PocketChefInterface/src/Help/PocketChefHelp.htm "$device/Help/"
+cp PocketChefInterface/src/config.xml "$device/"
+cp PocketChefInterface/src/Help/PocketChefHelp.htm "$device/Help/"
 
 port=${FOODSITE_PORT:-8931}
 mono stubs/FoodSite/bin/Debug/net48/FoodSite.exe $port &

@@ -6,7 +6,7 @@ cd "$(dirname "$0")"
 root=$PWD
 dotnet build -nologo -v q -clp:ErrorsOnly Tests/Tests.vbproj
 dotnet build -nologo -v q -clp:ErrorsOnly stubs/FoodSite/FoodSite.vbproj
-for bin in 003_PocketChefInterface/src/bin/Debug/net48 Tests/bin/Debug/net48; do
+for bin in PocketChefInterface/src/bin/Debug/net48 Tests/bin/Debug/net48; do
     gcc -shared -fPIC -O2 -Wall -o $bin/libcoredll.so stubs/coredll/coredll.c
 done
 
