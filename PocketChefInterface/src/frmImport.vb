@@ -220,7 +220,7 @@ Partial Public Class frmImport
             Catch ex As Exception
                 ' GetContentByUrl handles its own errors, so this catch covers the item lookup,
                 ' and it closes the form.
-                MsgBox(ex.Message & Chr(13) & Chr(10) & "Application Terminated", Nothing, Nothing)
+                MsgBox(ex.Message & vbCrLf & "Application Terminated", Nothing, Nothing)
                 Me.Close()
             End Try
         Else

@@ -53,7 +53,7 @@ Public Class frmNewCookbook
             Me.Close()
         Catch objError As Exception
 
-            MsgBox(objError.Message & Chr(13) & Chr(10) & "Application Terminated", MsgBoxStyle.OKOnly)
+            MsgBox(objError.Message & vbCrLf & "Application Terminated", MsgBoxStyle.OKOnly)
             Me.Close()
 
         End Try
@@ -73,7 +73,7 @@ Public Class frmNewCookbook
             mCook = New CookBook
 
         Catch objError As Exception
-            MsgBox(objError.Message & Chr(13) & Chr(10) & "Application Terminated", MsgBoxStyle.OKOnly)
+            MsgBox(objError.Message & vbCrLf & "Application Terminated", MsgBoxStyle.OKOnly)
             Me.Close()
         End Try
     End Sub
@@ -102,7 +102,7 @@ Public Class frmNewCookbook
 
 
         Catch objError As Exception
-            MsgBox(objError.Message & Chr(13) & Chr(10) & "Application Terminated", MsgBoxStyle.OKOnly)
+            MsgBox(objError.Message & vbCrLf & "Application Terminated", MsgBoxStyle.OKOnly)
             Me.Close()
         End Try
     End Sub

@@ -165,7 +165,7 @@ Public Class frmNewRecipe
             txtName.SelectAll()
 
         Catch ex As Exception
-            MsgBox(ex.Message & Chr(13) & Chr(10) & "Application Terminated")
+            MsgBox(ex.Message & vbCrLf & "Application Terminated")
             Me.Close()
         End Try
     End Sub

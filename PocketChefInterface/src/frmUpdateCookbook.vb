@@ -51,7 +51,7 @@ Public Class frmUpdateCookbook
 
             Me.Close()
         Catch ex As System.Exception
-            MsgBox(ex.Message + Chr(13) + Chr(10) + "Application Terminated")
+            MsgBox(ex.Message + vbCrLf + "Application Terminated")
             Me.Close()
         End Try
 
@@ -79,7 +79,7 @@ Public Class frmUpdateCookbook
 
 
         Catch ex As System.Exception
-            MsgBox(ex.Message + Chr(13) + Chr(10) + "Application Terminated")
+            MsgBox(ex.Message + vbCrLf + "Application Terminated")
             Me.Close()
         End Try
     End Sub

@@ -93,7 +93,7 @@ Public Class frmUpdateRecipe
             Me.AutoBinding()
             Me.LoadImage()
         Catch ex As Exception
-            MsgBox(ex.Message + Chr(13) + Chr(10) + "Application Terminated")
+            MsgBox(ex.Message + vbCrLf + "Application Terminated")
             Me.Close()
         End Try
 

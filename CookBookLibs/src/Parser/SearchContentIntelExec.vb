@@ -32,9 +32,9 @@ Namespace Parser
 
                 ' Line breaks and tabs are dropped so "</tr><tr>" matches even when the markup
                 ' puts whitespace between the tags.
-                input = Replace(input, Chr(13), "")     'remove \r (return)
-                input = Replace(input, Chr(10), "")         'remove \n (newline)
-                input = Replace(input, Chr(9), "")          'remove \t (tab)
+                input = Replace(input, ControlChars.Cr, "")     'remove \r (return)
+                input = Replace(input, ControlChars.Lf, "")         'remove \n (newline)
+                input = Replace(input, ControlChars.Tab, "")          'remove \t (tab)
                 input = Replace(input, ControlChars.NewLine, "")
                 tmp = Split(input, "</tr><tr>")
 

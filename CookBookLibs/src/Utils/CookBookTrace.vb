@@ -32,7 +32,7 @@ Namespace Utils
 		Public Shared Sub SetTextFileTraceOn()
 
 			' Add a default listener when tracing is configured.
-			If CookBookConfig.CookTrace() <> 0 Then
+			If CookBookConfig.CookTrace() <> TraceLevel.Off Then
 				Try
 					Debug.Listeners.Add(New DefaultTraceListener)
 				Catch e As Exception
@@ -44,7 +44,7 @@ Namespace Utils
 		Public Shared Sub SetTextFileTraceOff()
 			' This must see the same CookTrace value as the On call, or the indent is left
 			' unbalanced.
-			If CookBookConfig.CookTrace <> 0 Then
+			If CookBookConfig.CookTrace <> TraceLevel.Off Then
 				Debug.IndentLevel -= 1
 				Try
 				Catch e As Exception
@@ -59,7 +59,7 @@ Namespace Utils
 
 		Public Shared ReadOnly Property TraceError() As Boolean
 			Get
-				If CookBookConfig.CookTrace >= 1 Then
+				If CookBookConfig.CookTrace >= TraceLevel.Error Then
 					Return True
 				Else
 					Return False
@@ -70,7 +70,7 @@ Namespace Utils
 		Public Shared ReadOnly Property TraceInfo() As Boolean
 			Get
 				' For example, CookTrace 2 enables errors and info but not warnings or verbose.
-				If CookBookConfig.CookTrace >= 2 Then
+				If CookBookConfig.CookTrace >= TraceLevel.Info Then
 					Return True
 				Else
 					Return False
@@ -80,7 +80,7 @@ Namespace Utils
 
 		Public Shared ReadOnly Property TraceWarning() As Boolean
 			Get
-				If CookBookConfig.CookTrace >= 3 Then
+				If CookBookConfig.CookTrace >= TraceLevel.Warning Then
 					Return True
 				Else
 					Return False
@@ -90,7 +90,7 @@ Namespace Utils
 
 		Public Shared ReadOnly Property TraceVerbose() As Boolean
 			Get
-				If CookBookConfig.CookTrace >= 4 Then
+				If CookBookConfig.CookTrace >= TraceLevel.Verbose Then
 					Return True
 				Else
 					Return False
@@ -100,7 +100,7 @@ Namespace Utils
 
 		Public Shared ReadOnly Property TraceOff() As Boolean
 			Get
-				If CookBookConfig.CookTrace = 0 Then
+				If CookBookConfig.CookTrace = TraceLevel.Off Then
 					Return True
 				Else
 					Return False
