@@ -121,9 +121,7 @@ Partial Public Class frmImport
                 Dim newRecipe As New frmNewRecipe()
                 newRecipe.Cookbook = _Cookbook
                 newRecipe.NewRecipe = objRecipe
-                Dim open As Integer = newRecipe.ShowDialog
-                If open = Windows.Forms.DialogResult.OK Then
-                End If
+                newRecipe.ShowDialog()
                 newRecipe.Dispose()
 
             Else

@@ -85,9 +85,9 @@ Public Class frmListRecipes
             Dim li As New ListViewItem
             ' Sub-items are added in column order: name, author, level, then ID.
             li.Text = dv.Item(i)("RecipeName").ToString
-            li.SubItems.Add((dv.Item(i)("RecipeAuthor").ToString))
-            li.SubItems.Add((dv.Item(i)("RecipeLevel").ToString))
-            li.SubItems.Add((dv.Item(i)("RecipeID").ToString))
+            li.SubItems.Add(dv.Item(i)("RecipeAuthor").ToString)
+            li.SubItems.Add(dv.Item(i)("RecipeLevel").ToString)
+            li.SubItems.Add(dv.Item(i)("RecipeID").ToString)
             lvRecipes.Items.Add(li)
         Next
         lvRecipes.Visible = True
@@ -241,7 +241,7 @@ Public Class frmListRecipes
         Dim sa(128) As Byte
         Dim pPocketChefHelp As New Utils.PocketChefHelp
         ' sa(128) holds 129 bytes.
-        Call Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, CType(sa, Byte()), pPocketChefHelp)
+        Call Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, sa, pPocketChefHelp)
     End Sub
 
     Private Sub mnuImportsFoodtv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportsFoodtv.Click

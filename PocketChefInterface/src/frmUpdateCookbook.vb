@@ -1,10 +1,7 @@
-Imports CookBookLibs.DataType.CookBookDataSet
-
 Public Class frmUpdateCookbook
     Inherits System.Windows.Forms.Form
 
 
-    Private dsCook As DataSet
     Private mCook As New CookBookLibs.DataType.CookBook
     Private strSelectedID As String
 

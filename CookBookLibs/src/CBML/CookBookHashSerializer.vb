@@ -118,7 +118,7 @@ Namespace CBML
 
 		Public ReadOnly Property ID() As String
 			Get
-				Return CookbookID.ToString()
+				Return CookbookID
 			End Get
 		End Property
 
@@ -144,7 +144,7 @@ Namespace CBML
 
 		Public ReadOnly Property Directory() As String
 			Get
-				Return CookbookDirectory.ToString()
+				Return CookbookDirectory
 			End Get
 		End Property
 

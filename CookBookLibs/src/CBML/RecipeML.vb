@@ -37,7 +37,7 @@ Namespace CBML
         <XmlElement("CookBookID")> _
         Public Property CID() As String
             Get
-                Return Me.CookbookID.ToString
+                Return Me.CookbookID
             End Get
             Set(ByVal Value As String)
                 Me.CookbookID = Value
@@ -47,7 +47,7 @@ Namespace CBML
         <XmlElement("RecipeID")> _
         Public Property ID() As String
             Get
-                Return Me.RecipeID.ToString
+                Return Me.RecipeID
             End Get
             Set(ByVal Value As String)
                 Me.SetRecipeID = Value

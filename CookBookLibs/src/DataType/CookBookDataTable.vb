@@ -161,7 +161,6 @@ Namespace DataType
 		Public Sub Insert(ByVal cookObj As CookBook)
 			Debug.IndentLevel += 1
 			Dim drCookBook As DataRow = Me.NewRow() ' create new empty row
-			drCookBook = Me.NewRow()
 			drCookBook("CookbookID") = cookObj.CookbookID
 			drCookBook("CookbookName") = cookObj.CookbookName
 			drCookBook("CookbookDescription") = cookObj.CookbookDescription
@@ -178,9 +177,8 @@ Namespace DataType
 		''' <remarks>The cookObj is refreshed before updating the Datatable row</remarks>
 		Public Sub Update(ByVal cookObj As CookBook)
 			Debug.IndentLevel += 1
-			Dim drCookbook As DataRow = Me.NewRow()		' create new empty row
 			' Find returns Nothing when no row has this ID.
-			drCookbook = Me.Rows.Find(cookObj.CookbookID)	 ' Find the row based on ID
+			Dim drCookbook As DataRow = Me.Rows.Find(cookObj.CookbookID)	 ' Find the row based on ID
 
 			' Refresh runs before the copy, so the row gets the values as Refresh leaves them.
 			cookObj.Refresh()
@@ -198,8 +196,7 @@ Namespace DataType
 		''' <remarks>Call this method to remove row from the Datatable</remarks>
 		Public Sub Delete(ByVal cookObj As CookBook)
 			Debug.IndentLevel += 1
-			Dim drCookbook As DataRow = Me.NewRow()			 ' create new empty row
-			drCookbook = Me.Rows.Find(cookObj.CookbookID)	 ' Find the row based on ID
+			Dim drCookbook As DataRow = Me.Rows.Find(cookObj.CookbookID)	 ' Find the row based on ID
 			' Remove drops the row outright instead of marking it Deleted, so RejectChanges cannot
 			' bring it back.
 			Me.Rows.Remove(drCookbook)						 ' Explicit remove
@@ -214,8 +211,7 @@ Namespace DataType
 		''' <remarks>Use this method to locate Cookbook datarows in Datatable</remarks>
 		Public Function Item(ByVal cookObj As CookBook) As DataRow
 			Debug.IndentLevel += 1
-			Dim drCookbook As DataRow = Me.NewRow() ' create new empty row
-			drCookbook = Me.Rows.Find(cookObj.CookbookID)
+			Dim drCookbook As DataRow = Me.Rows.Find(cookObj.CookbookID)
 			Debug.IndentLevel -= 1
 			Return drCookbook
 		End Function

@@ -178,9 +178,7 @@ Public Class RecipeDataTable
     ''' </summary>
     Public Sub Update(ByVal repObj As Recipe)
         Debug.IndentLevel += 1
-        Dim wRow As DataRow = NewRow()
-
-        wRow = MyBase.Rows.Find(repObj.RecipeID)
+        Dim wRow As DataRow = MyBase.Rows.Find(repObj.RecipeID)
         repObj.Refresh()
 
         wRow("RecipeName") = repObj.RecipeName
@@ -203,8 +201,7 @@ Public Class RecipeDataTable
     ''' </summary>
     Public Sub Delete(ByVal repObj As Recipe)
         Debug.IndentLevel += 1
-        Dim wRow As DataRow = NewRow()
-        wRow = MyBase.Rows.Find(repObj.RecipeID)
+        Dim wRow As DataRow = MyBase.Rows.Find(repObj.RecipeID)
         MyBase.Rows.Remove(wRow)
         Debug.IndentLevel -= 1
     End Sub
@@ -214,8 +211,7 @@ Public Class RecipeDataTable
     ''' </summary>
     Public Function Item(ByVal repID As String) As DataRow
         Debug.IndentLevel += 1
-        Dim wRow As DataRow = NewRow()
-        wRow = MyBase.Rows.Find(repID)
+        Dim wRow As DataRow = MyBase.Rows.Find(repID)
         Debug.IndentLevel -= 1
         Return wRow
     End Function
@@ -238,7 +234,7 @@ Public Class RecipeDataTable
 
     Public Function RecipeOverView(ByVal pCookbookID As String) As DataView
         Debug.IndentLevel += 1
-        Dim wColumn As New DataColumn
+        Dim wColumn As DataColumn
         Dim wTable As New DataTable("Recipe")
         Dim wTemp As DataTable
         Dim wDataView As DataView
@@ -270,15 +266,7 @@ Public Class RecipeDataTable
 
     Public Function RecipeSingleView(ByVal pRecipeID As String) As Recipe
         Debug.IndentLevel += 1
-        Dim wColumn As New DataColumn
-        Dim wTable As New DataTable("Recipe")
         Dim strFilter As String
-
-        For Each wColumn In MyBase.Columns
-            If dccSingleView.Contains(wColumn.ColumnName) Then
-                wTable.Columns.Add(wColumn.ColumnName, wColumn.DataType)
-            End If
-        Next
 
         strFilter = "RecipeID = '" + Replace(pRecipeID, "'", "''") + "'"
 

@@ -26,7 +26,6 @@ Namespace Parser
         ''' </summary>
         Private Const _MaxLineLength As Integer = 70
         Private Const _PassingPoint As Integer = 7
-        Private _Regex As Regex
         Private _TotalPoint As Integer
         Private _Result As Boolean
         Private _Data() As String
@@ -41,7 +40,6 @@ Namespace Parser
             _Data = Split(input, vbLf)
             _TotalPoint = 0
             _Result = False
-            _Regex = New Regex("")
         End Sub
 
 #End Region

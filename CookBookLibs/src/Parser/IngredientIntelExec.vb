@@ -24,10 +24,10 @@ Public Class IngredientIntelExec
         For pos As Integer = 0 To input.Count - 1
             _IngIntel = New IngredientIntel(CType(input.Item(pos), String))
             If _IngIntel.RunIntel = True Then
-                _IngText.Append(CType(input.Item(pos), Object))
+                _IngText.Append(input.Item(pos))
                 _IngText.Append(ControlChars.NewLine)
             Else
-                _PcdText.Append(CType(input.Item(pos), Object))
+                _PcdText.Append(input.Item(pos))
                 _PcdText.Append(ControlChars.NewLine)
             End If
         Next

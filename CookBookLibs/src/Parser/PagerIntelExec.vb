@@ -27,8 +27,6 @@ Namespace Parser
             ' Example: "/recipes/3,00.html" with totalpage 2 gives "/recipes/1,00.html" and
             ' "/recipes/2,00.html". A URL with no match is copied unchanged into every row.
             Dim ptnstr As String = "\d+,00.html"
-            Dim ptnURL As New Regex("")
-            Dim alTabRow As New ArrayList
             Dim pagerFile As Integer
             Dim newPagerFileName As String
             Dim newPagerURLString As String
@@ -60,7 +58,6 @@ Namespace Parser
             Dim varColumn As DataColumn
 
             'page Id
-            varColumn = New DataColumn
             varColumn = New DataColumn
             varColumn.DataType = GetType(System.Int32)
             varColumn.ColumnName = "PageID"

@@ -161,7 +161,6 @@ Namespace Parser
 
                 'Initiate the Regex object
                 Dim tmpReg As New RegUtils
-                Dim tmpRegStr As New RegString
 
                 'Declare variables that accept the matches
                 Dim tmpTitle As String
@@ -206,7 +205,6 @@ Namespace Parser
 
                 'Initiate the Regex object
                 Dim tmpReg As New RegUtils
-                Dim tmpRegStr As New RegString
 
                 ' If the page matches the not-found pattern, the flag becomes False, the block is
                 ' skipped and the function returns Nothing.
@@ -250,7 +248,6 @@ Namespace Parser
 
                 'Initiate the Regex object
                 Dim tmpReg As New RegUtils
-                Dim tmpRegStr As New RegString
 
                 ' A not-found page skips the block below, returns Nothing and leaves pager and
                 ' total unchanged.

@@ -10,7 +10,6 @@ Namespace Parser
     Public Class SearchContentIntelExec
         Private _dtRep As New RecipeDataTable("SearchContent")
         Private _regutils As New RegExpert.Core.RegUtils
-        Private _regstr As New RegExpert.FoodTV.RegString
 
         Public Property RecipeTable() As RecipeDataTable
             Get

@@ -8,8 +8,6 @@ Namespace Utils
 	''' enables.
 	''' </summary>
 	Public Class CookBookTrace
-		Private Shared mFS As System.IO.FileStream
-		Private Shared mConfig As CookBookConfig
 
 		''' <summary>
 		''' Levels are cumulative: each property below but TraceOff is true for its own value and for
@@ -46,10 +44,6 @@ Namespace Utils
 			' unbalanced.
 			If CookBookConfig.CookTrace <> TraceLevel.Off Then
 				Debug.IndentLevel -= 1
-				Try
-				Catch e As Exception
-					Throw e
-				End Try
 			End If
 		End Sub
 #End Region

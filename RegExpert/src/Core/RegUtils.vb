@@ -7,9 +7,6 @@ Namespace Core
         ''' Each regStr argument is a two-element array: the pattern first, then the group name to
         ''' return, where "0" means the whole match.
         ''' </summary>
-        Dim _Regex As Regex = New Regex("")
-
-
         Function HasValue(ByVal input As String, ByVal regStr() As String, ByVal options As RegexOptions) As Boolean
 
             ' Reads regStr(1) even though only the pattern is used, so a one-element array throws
