@@ -241,10 +241,10 @@ Partial Public Class frmImport
 
     Private Sub mnuHelp1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelp1.Click
         ' VB array bounds are inclusive, so this allocates 129 bytes.
-        Dim bFile(128) As Byte
-        Dim objHelp As New CookBookLibs.Utils.PocketChefHelp()
+        Dim startupInfo(128) As Byte
+        Dim helpInfo As New CookBookLibs.Utils.PocketChefHelp()
 
-        CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, bFile, objHelp)
+        CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
 
     End Sub
 

@@ -172,10 +172,10 @@ Public Class frmListRecipes
 
     Friend Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         If Me.lvRecipes.SelectedIndices.Count > 0 Then
-            Dim mSelectedID As String = Me.lvRecipes.Items(Me.lvRecipes.SelectedIndices.Item(0)).SubItems(3).Text
+            Dim selectedID As String = Me.lvRecipes.Items(Me.lvRecipes.SelectedIndices.Item(0)).SubItems(3).Text
             Try
                 If MsgBox("Are you sure ?", MsgBoxStyle.YesNo, "Delete Cookbook") = MsgBoxResult.Yes Then
-                    mRecipe = New Datatype.Recipe(frmMain.Recipes.Item(mSelectedID))
+                    mRecipe = New Datatype.Recipe(frmMain.Recipes.Item(selectedID))
                     DataType.Recipe.Delete(mRecipe, frmMain.Recipes)
                     LoadRecipes("RecipeName, RecipeAuthor, RecipeLevel", "ASC")
                 End If
@@ -238,10 +238,10 @@ Public Class frmListRecipes
     End Sub
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
-        Dim sa(128) As Byte
-        Dim pPocketChefHelp As New Utils.PocketChefHelp
-        ' sa(128) holds 129 bytes.
-        Call Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, sa, pPocketChefHelp)
+        Dim startupInfo(128) As Byte
+        Dim helpInfo As New Utils.PocketChefHelp
+        ' startupInfo(128) holds 129 bytes.
+        Call Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
     End Sub
 
     Private Sub mnuImportsFoodtv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportsFoodtv.Click

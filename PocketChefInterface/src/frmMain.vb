@@ -304,13 +304,13 @@ Partial Public Class frmMain
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
 
-        Dim pinfo As Byte()
-        Dim psark As PocketChefHelp
+        Dim startupInfo As Byte()
+        Dim helpInfo As PocketChefHelp
         ' An upper bound of 128 gives a buffer of 129 bytes.
-        ReDim pinfo(128)
-        psark = New PocketChefHelp()
+        ReDim startupInfo(128)
+        helpInfo = New PocketChefHelp()
 
-        PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, pinfo, psark)
+        PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
 
     End Sub
 End Class

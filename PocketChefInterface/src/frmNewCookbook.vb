@@ -127,10 +127,10 @@ Public Class frmNewCookbook
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
         Dim intProcess As Integer
-        Dim strPath() As Byte
+        Dim startupInfo() As Byte
         'now call the create process and see if we can bring up the help file.
-        ReDim strPath(128)
-        Dim objCHM As New CookBookLibs.Utils.PocketChefHelp
-        intProcess = CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, strPath, objCHM)
+        ReDim startupInfo(128)
+        Dim helpInfo As New CookBookLibs.Utils.PocketChefHelp
+        intProcess = CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
     End Sub
 End Class

@@ -217,10 +217,10 @@ Public Class frmNewRecipe
 
         Dim createProcResult As Integer
         Dim startupInfo(128) As Byte
-        Dim helpApp As Utils.PocketChefHelp
-        helpApp = New Utils.PocketChefHelp
+        Dim helpInfo As Utils.PocketChefHelp
+        helpInfo = New Utils.PocketChefHelp
         ' The help page opens in a separate process, so this form keeps running.
-        createProcResult = Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpApp)
+        createProcResult = Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
 
     End Sub
 

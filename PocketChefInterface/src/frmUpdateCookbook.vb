@@ -64,9 +64,9 @@ Public Class frmUpdateCookbook
 
     Private Sub mnuCredits_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCredit.Click
 
-        Dim strCredit As New frmCredit
+        Dim fCredit As New frmCredit
 
-        strCredit.Show()
+        fCredit.Show()
 
     End Sub
 
@@ -100,19 +100,19 @@ Public Class frmUpdateCookbook
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
 
-        Dim strCredit As New frmAbout
+        Dim fAbout As New frmAbout
 
-        strCredit.Show()
+        fAbout.Show()
 
     End Sub
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
 
-        Dim bytLink(128) As Byte
-        Dim objNewStartup As New CookBookLibs.Utils.PocketChefHelp
+        Dim startupInfo(128) As Byte
+        Dim helpInfo As New CookBookLibs.Utils.PocketChefHelp
 
         CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", _
-        IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, bytLink, objNewStartup)
+        IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
 
 
     End Sub

@@ -160,11 +160,11 @@ Public Class frmUpdateRecipe
     End Sub
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
-        Dim lpCommandLine() As Byte
+        Dim startupInfo() As Byte
         ' A VB upper bound of 128 gives 129 bytes, indexes 0 to 128.
-        ReDim lpCommandLine(128)
-        Dim HelpFile As New CookBookLibs.Utils.PocketChefHelp
-        PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, lpCommandLine, HelpFile)
+        ReDim startupInfo(128)
+        Dim helpInfo As New CookBookLibs.Utils.PocketChefHelp
+        PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
     End Sub
 
 End Class

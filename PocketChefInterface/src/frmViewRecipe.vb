@@ -216,11 +216,11 @@ Public Class frmViewRecipe
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
         ' Byte(128) gives 129 elements, indexed 0 to 128.
-        Dim buffer As Byte() = New Byte(128) {}
+        Dim startupInfo As Byte() = New Byte(128) {}
         Dim helpInfo As New CookBookLibs.Utils.PocketChefHelp
 
 
-        CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, buffer, helpInfo)
+        CookBookLibs.Utils.PocketChefHelp.CreateProcess("peghelp.exe", "\Program Files\PocketChef\Help\PocketChefHelp.htm", IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, startupInfo, helpInfo)
     End Sub
 
 

@@ -351,20 +351,20 @@ Public Class Recipe
     ''' </summary>
     Private Function JoinIngredientsToStr(ByVal pIngredients() As Ingredient) As String
         Debug.IndentLevel += 1
-        Dim ary As Integer
+        Dim i As Integer
         Try
             If RecipeIngredientsTotal = 0 Or pIngredients Is Nothing Then
                 JoinIngredientsToStr = ""
                 Exit Function
             End If
 
-            ary = 0
-            Dim RecipeIngredientsAry As String = ""
+            i = 0
+            Dim strIngredients As String = ""
 
-            For ary = 0 To RecipeIngredientsTotal - 1
-                RecipeIngredientsAry = RecipeIngredientsAry + pIngredients(ary).mItem + vbCrLf
+            For i = 0 To RecipeIngredientsTotal - 1
+                strIngredients = strIngredients + pIngredients(i).mItem + vbCrLf
             Next
-            JoinIngredientsToStr = RecipeIngredientsAry
+            JoinIngredientsToStr = strIngredients
         Catch ex As Exception
             Throw ex
         Finally

@@ -20,7 +20,7 @@ Namespace Parser
         ''' <summary>
         ''' Matches a line ending in word characters and a colon, such as "For the sauce:".
         ''' </summary>
-        Private Const _IsBeganWithTitleColonRegex As String = "([\w]+\:$)"
+        Private Const _IsEndWithTitleColonRegex As String = "([\w]+\:$)"
         ''' <summary>
         ''' A line counts as short below 70 characters. Exactly 70 does not count.
         ''' </summary>
@@ -89,7 +89,7 @@ Namespace Parser
             'If is valid, why bother calling each function to process it
             If Not _Result Then
                 For i As Integer = 0 To _Data.Length - 1
-                    If ValidateByRegex(_Data(i).Trim, _IsBeganWithTitleColonRegex) = True Then
+                    If ValidateByRegex(_Data(i).Trim, _IsEndWithTitleColonRegex) = True Then
                         _TotalPoint = _TotalPoint + 1
                     End If
                 Next
