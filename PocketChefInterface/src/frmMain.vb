@@ -261,20 +261,18 @@ Partial Public Class frmMain
             ' separator: "\A\" and "B" give "\A\B.xml".
             cookbookFilePath = CookBookConfig.CookbookDirPath() & CookBookConfig.CookbookFilename() & ".xml"
             If Not File.Exists(cookbookFilePath) Then
-                If Not File.Exists(cookbookFilePath) Then
-                    Dim w As XmlTextWriter
+                Dim w As XmlTextWriter
 
-                    ' CreateNew throws an IOException if the file already exists, which the
-                    ' handler below reports before closing the form.
-                    w = New XmlTextWriter(New FileStream(cookbookFilePath, FileMode.CreateNew), Encoding.UTF8)
-                    w.WriteStartDocument()
-                    ' An empty CookBooks root element is the empty cookbook store.
-                    w.WriteStartElement("CookBooks")
-                    w.WriteEndElement()
-                    w.WriteEndDocument()
-                    w.Flush()
-                    w.Close()
-                End If
+                ' CreateNew throws an IOException if the file already exists, which the
+                ' handler below reports before closing the form.
+                w = New XmlTextWriter(New FileStream(cookbookFilePath, FileMode.CreateNew), Encoding.UTF8)
+                w.WriteStartDocument()
+                ' An empty CookBooks root element is the empty cookbook store.
+                w.WriteStartElement("CookBooks")
+                w.WriteEndElement()
+                w.WriteEndDocument()
+                w.Flush()
+                w.Close()
             End If
 
             If Not Directory.Exists(CookBookConfig.RecipeDirPath()) Then

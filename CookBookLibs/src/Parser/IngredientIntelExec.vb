@@ -71,8 +71,6 @@ Public Class IngredientIntelExec
     Private Function Formatting(ByVal input As String) As String
         Dim regstr As String = "\<BR\>"
         Dim specialStr As String = "\<P\>"
-        Dim deletenChr As String = "[\<[\w|\\]+\>|\s]*"
-        Dim reg As New System.Text.RegularExpressions.Regex(regstr)
         Dim temp As String
         ' Only LF is removed. The CR of each appended NewLine stays, so line ends between items
         ' become a bare CR.
